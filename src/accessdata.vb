@@ -1,12 +1,12 @@
 Namespace accessdata
 
     ''' <summary>
-    ''' The playlist database: one file beside the program (for the tests, beside their assembly),
-    ''' reached through an OLE DB connection string for the Access engine.
+    ''' The playlist database: one file beside the program's assembly, wherever that is loaded
+    ''' from, reached through an OLE DB connection string for the Access engine.
     ''' </summary>
     Public Class koneksidata
 
-        Public Shared ReadOnly connectionstring As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "playlist.mdb")
+        Public Shared ReadOnly connectionstring As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & IO.Path.Combine(IO.Path.GetDirectoryName(GetType(koneksidata).Assembly.Location), "playlist.mdb")
 
         Dim conn As New OleDb.OleDbConnection(connectionstring)
 
