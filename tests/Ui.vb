@@ -43,6 +43,15 @@ Public Module Ui
         End While
     End Sub
 
+    ' Lets the timers run until the condition holds, for at most the given time.
+    Public Function Until(condition As Func(Of Boolean), milliseconds As Integer) As Boolean
+        Dim deadline As DateTime = DateTime.Now.AddMilliseconds(milliseconds)
+        While Not condition() AndAlso DateTime.Now < deadline
+            Pump(20)
+        End While
+        Return condition()
+    End Function
+
     ' Raises one of a control's events (OnClick, OnDoubleClick, ...) as the control raises it.
     Public Sub Raise(target As Object, handler As String, e As EventArgs)
         Dim method As MethodInfo = target.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, {e.GetType()}, Nothing)
@@ -58,10 +67,11 @@ Public Module Ui
         Raise(target, "OnKeyPress", New KeyPressEventArgs(key))
     End Sub
 
-    ' Runs body and answers every message box it shows with OK; gives their texts.
+    ' Runs body and answers every message box it shows with OK after a moment, as a user would;
+    ' gives their texts.
     Public Function Messages(body As Action) As List(Of String)
         Dim texts As New List(Of String)
-        Using closer As New Windows.Forms.Timer With {.Interval = 50}
+        Using closer As New Windows.Forms.Timer With {.Interval = 300}
             AddHandler closer.Tick, Sub()
                                         For Each open As Form In Application.OpenForms.Cast(Of Form).ToList()
                                             If open.GetType().Name.Contains("MessageBox") Then
