@@ -1,6 +1,8 @@
-' Stand-in for the music site that FormInternet's connection check fetches: an HttpListener on
-' 127.0.0.1 at the port it is given. The program reaches it through the http_proxy setting.
-' It answers 200 with a short page for "/", and 404 for a path it doesn't have.
+' Stand-in for the music site that FormInternet's connection check fetches: an HttpListener at
+' the port it is given, that the program reaches at 127.0.0.1 through the http_proxy setting.
+' Mono's HttpListener takes a request for another host (the site's, sent through a proxy) only
+' on a wildcard prefix. It answers 200 with a short page for "/", and 404 for a path it doesn't
+' have.
 Imports System.Net
 Imports System.Text
 
@@ -8,7 +10,7 @@ Public Class MusicSite
     Private ReadOnly listener As New HttpListener
 
     Public Sub New(port As Integer)
-        listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
+        listener.Prefixes.Add("http://*:" & port & "/")
     End Sub
 
     Public Sub Start()

@@ -1,6 +1,7 @@
 Imports System.IO
 Imports System.Text
 Imports StandIn.OleDb
+Imports cylaTor
 
 ''' <summary>The playlist table, reached the way the program reaches it.</summary>
 Public Module Db
@@ -71,5 +72,34 @@ Public Module TestMedia
         End Using
         Return path
     End Function
+
+End Module
+
+''' <summary>The main window, created as the program creates it (its default instance).</summary>
+Public Module MainWindow
+
+    Public Function Open() As PlayeriNaVB
+        Dim form As PlayeriNaVB = App.MyProject.Forms.PlayeriNaVB
+        form.Show()
+        Return form
+    End Function
+
+    ' Opens it on a playlist of silent songs (song0, song1, ...) of the given lengths.
+    Public Function Start(ParamArray seconds As Double()) As PlayeriNaVB
+        Dim folder As String = TestMedia.Folder()
+        Db.Reset(seconds.Select(Function(length, i) TestMedia.Wav(Path.Combine(folder, "song" & i & ".wav"), length)).ToArray())
+        Return Open()
+    End Function
+
+    ' The song that plays, by file name.
+    Public Function Playing(form As PlayeriNaVB) As String
+        If form.AxWindowsMediaPlayer1.playState <> WMPLib.WMPPlayState.wmppsPlaying Then Return "(not playing)"
+        Return Path.GetFileNameWithoutExtension(form.AxWindowsMediaPlayer1.URL)
+    End Function
+
+    Public Sub PlayRow(form As PlayeriNaVB, index As Integer)
+        form.PlayList.SelectedIndex = index
+        Ui.Raise(form.PlayList, "OnDoubleClick", EventArgs.Empty)
+    End Sub
 
 End Module

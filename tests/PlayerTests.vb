@@ -4,27 +4,13 @@ Imports WMPLib
 
 Public Class PlayerTests
 
-    Private Shared Function Started(ParamArray seconds As Double()) As PlayeriNaVB
-        Dim folder As String = TestMedia.Folder()
-        Db.Reset(seconds.Select(Function(length, i) TestMedia.Wav(Path.Combine(folder, "song" & i & ".wav"), length)).ToArray())
-        Dim form As PlayeriNaVB = App.MyProject.Forms.PlayeriNaVB
-        form.Show()
-        Return form
-    End Function
-
-    Private Shared Function Playing(form As PlayeriNaVB) As String
-        If form.AxWindowsMediaPlayer1.playState <> WMPPlayState.wmppsPlaying Then Return "(not playing)"
-        Return Path.GetFileNameWithoutExtension(form.AxWindowsMediaPlayer1.URL)
-    End Function
-
     <Fact>
     Public Sub PlayingTheSelectedRowPlaysItAtTheTrackbarVolumeAndScrollsItsTitle()
         Ui.Run(Sub()
-                   Dim form As PlayeriNaVB = Started(30, 30)
+                   Dim form As PlayeriNaVB = MainWindow.Start(30, 30)
                    form.TrackbarVolumeku.Value = 35
-                   form.PlayList.SelectedIndex = 1
-                   Ui.Raise(form.PlayList, "OnDoubleClick", EventArgs.Empty)
-                   Assert.Equal("song1", Playing(form))
+                   MainWindow.PlayRow(form, 1)
+                   Assert.Equal("song1", MainWindow.Playing(form))
                    Assert.Equal(35, form.AxWindowsMediaPlayer1.settings.volume)
                    Assert.Equal("1", form.LINURUT.Text)
                    Assert.Equal("song1 | ", form.Text)
@@ -32,7 +18,7 @@ Public Class PlayerTests
                    Assert.NotNull(form.PictureBox1.Image)
                    form.PlayList.SelectedIndex = 0
                    Ui.PressKey(form.PlayList, ChrW(13))
-                   Assert.Equal("song0", Playing(form))
+                   Assert.Equal("song0", MainWindow.Playing(form))
                    Assert.Equal("0", form.LINURUT.Text)
                End Sub)
     End Sub
@@ -40,9 +26,8 @@ Public Class PlayerTests
     <Fact>
     Public Sub PlayPauseToggleStopPausesAndSeekFastForwards()
         Ui.Run(Sub()
-                   Dim form As PlayeriNaVB = Started(60)
-                   form.PlayList.SelectedIndex = 0
-                   Ui.Raise(form.PlayList, "OnDoubleClick", EventArgs.Empty)
+                   Dim form As PlayeriNaVB = MainWindow.Start(60)
+                   MainWindow.PlayRow(form, 0)
                    Ui.Click(form.BTPlay)
                    Assert.Equal(WMPPlayState.wmppsPaused, form.AxWindowsMediaPlayer1.playState)
                    Ui.Raise(form, "OnEnter", EventArgs.Empty)
@@ -63,51 +48,47 @@ Public Class PlayerTests
     <Fact>
     Public Sub NextAndBackStepFromTheLastStartedRowNextPastTheLastGoesBackToTheFirstAndBackFromTheFirstStops()
         Ui.Run(Sub()
-                   Dim form As PlayeriNaVB = Started(30, 30, 30)
-                   form.PlayList.SelectedIndex = 0
-                   Ui.Raise(form.PlayList, "OnDoubleClick", EventArgs.Empty)
+                   Dim form As PlayeriNaVB = MainWindow.Start(30, 30, 30)
+                   MainWindow.PlayRow(form, 0)
                    Ui.Click(form.BTNext)
-                   Assert.Equal("song1", Playing(form))
+                   Assert.Equal("song1", MainWindow.Playing(form))
                    form.NextToolStripMenuItem.PerformClick()
                    Assert.Equal("2", form.LINURUT.Text)
                    Assert.Equal({"Back to first song !!"}, Ui.Messages(Sub() Ui.Click(form.BTNext)))
-                   Assert.True(Ui.Until(Function() Playing(form) = "song0", 1000))
+                   Assert.True(Ui.Until(Function() MainWindow.Playing(form) = "song0", 1000))
                    Ui.Click(form.BTBack)
-                   Assert.Equal("(not playing)", Playing(form))
-                   form.PlayList.SelectedIndex = 2
-                   Ui.Raise(form.PlayList, "OnDoubleClick", EventArgs.Empty)
+                   Assert.Equal("(not playing)", MainWindow.Playing(form))
+                   MainWindow.PlayRow(form, 2)
                    Ui.Click(form.BTBack)
-                   Assert.Equal("song1", Playing(form))
+                   Assert.Equal("song1", MainWindow.Playing(form))
                    form.BackToolStripMenuItem.PerformClick()
-                   Assert.Equal("song0", Playing(form))
+                   Assert.Equal("song0", MainWindow.Playing(form))
                End Sub)
     End Sub
 
     <Fact>
     Public Sub AtATracksEndForwardModePlaysTheNextRowWrappingAndReplayModeReplaysIt()
         Ui.Run(Sub()
-                   Dim form As PlayeriNaVB = Started(1, 1)
-                   form.PlayList.SelectedIndex = 0
-                   Ui.Raise(form.PlayList, "OnDoubleClick", EventArgs.Empty)
+                   Dim form As PlayeriNaVB = MainWindow.Start(1, 1)
+                   MainWindow.PlayRow(form, 0)
                    Ui.Click(form.BTACAK)
-                   Assert.True(Ui.Until(Function() Playing(form) = "song1", 3000))
-                   Assert.True(Ui.Until(Function() Playing(form) = "song0", 3000))
+                   Assert.True(Ui.Until(Function() MainWindow.Playing(form) = "song1", 3000))
+                   Assert.True(Ui.Until(Function() MainWindow.Playing(form) = "song0", 3000))
                    form.AcakToolStripMenuItem.PerformClick()
                    Assert.Equal("R", form.LURUT.Text)
                    Ui.Pump(2500)
-                   Assert.True(Ui.Until(Function() Playing(form) = "song0", 1000))
+                   Assert.True(Ui.Until(Function() MainWindow.Playing(form) = "song0", 1000))
                    Assert.Equal("0", form.LINURUT.Text)
                    form.UrutToolStripMenuItem.PerformClick()
-                   Assert.True(Ui.Until(Function() Playing(form) = "song1", 3000))
+                   Assert.True(Ui.Until(Function() MainWindow.Playing(form) = "song1", 3000))
                End Sub)
     End Sub
 
     <Fact>
     Public Sub TheProgressBarAndLabelsFollowThePlayerAndAClickOnTheBarSeeks()
         Ui.Run(Sub()
-                   Dim form As PlayeriNaVB = Started(20)
-                   form.PlayList.SelectedIndex = 0
-                   Ui.Raise(form.PlayList, "OnDoubleClick", EventArgs.Empty)
+                   Dim form As PlayeriNaVB = MainWindow.Start(20)
+                   MainWindow.PlayRow(form, 0)
                    Assert.Equal("00:20", form.LBLDURASI.Text)
                    Ui.Pump(2300)
                    Assert.True(form.LBLDURASI.Visible And form.LBLPOSISI.Visible)
@@ -128,17 +109,17 @@ Public Class PlayerTests
     <Fact>
     Public Sub PlayingASearchHitPlaysThatFileAndHidesTheHits()
         Ui.Run(Sub()
-                   Dim form As PlayeriNaVB = Started(30, 30)
+                   Dim form As PlayeriNaVB = MainWindow.Start(30, 30)
                    form.TCARI.Text = "song1"
                    form.LISTCARI.SelectedIndex = 0
                    Ui.Raise(form.LISTCARI, "OnDoubleClick", EventArgs.Empty)
-                   Assert.Equal("song1", Playing(form))
+                   Assert.Equal("song1", MainWindow.Playing(form))
                    Assert.False(form.LISTCARI.Visible)
                    Assert.Equal("Search ...", form.TCARI.Text)
                    form.TCARI.Text = "song0"
                    form.LISTCARI.SelectedIndex = 0
                    Ui.PressKey(form.LISTCARI, ChrW(13))
-                   Assert.Equal("song0", Playing(form))
+                   Assert.Equal("song0", MainWindow.Playing(form))
                    Assert.False(form.LISTCARI.Visible)
                End Sub)
     End Sub
@@ -146,7 +127,7 @@ Public Class PlayerTests
     <Fact>
     Public Sub TheSettingsWindowSetsTheBalanceAndResetRecentresIt()
         Ui.Run(Sub()
-                   Dim form As PlayeriNaVB = Started()
+                   Dim form As PlayeriNaVB = MainWindow.Start()
                    form.ToolStripSettings.PerformClick()
                    Dim settings As FormSetting = App.MyProject.Forms.FormSetting
                    Assert.True(settings.Visible)

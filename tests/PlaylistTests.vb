@@ -7,12 +7,6 @@ Public Class PlaylistTests
         Return list.Items.Cast(Of PlayeriNaVB.Mp3Song).Select(Function(song) CStr(song.Name)).ToArray()
     End Function
 
-    Private Shared Function Started() As PlayeriNaVB
-        Dim form As PlayeriNaVB = App.MyProject.Forms.PlayeriNaVB
-        form.Show()
-        Return form
-    End Function
-
     <Fact>
     Public Sub AddSongStoresThePickedFilesAndListsThemByTagOrFileName()
         Dim folder As String = TestMedia.Folder()
@@ -20,14 +14,14 @@ Public Class PlaylistTests
         Dim plain As String = TestMedia.Wav(Path.Combine(folder, "plain song.wav"), 3)
         Db.Reset()
         Ui.Run(Sub()
-                   Dim form As PlayeriNaVB = Started()
+                   Dim form As PlayeriNaVB = MainWindow.Open()
                    form.import.InitialDirectory = folder
                    Ui.AnswerDialog(form.import, """tagged.wav"" ""plain song.wav""", Sub() Ui.Click(form.BTFile))
                    Assert.Equal({"1. Some Artist >> Some Title®00:02", "2. No Artist >> plain song®00:03"}, Listed(form.PlayList))
                    Assert.Equal("2", form.LJMITEM.Text)
                End Sub)
         Assert.Equal({tagged, plain}, Db.Paths())
-        Ui.Run(Sub() Assert.Equal(2, Started().PlayList.Items.Count))
+        Ui.Run(Sub() Assert.Equal(2, MainWindow.Open().PlayList.Items.Count))
     End Sub
 
     <Fact>
@@ -40,7 +34,7 @@ Public Class PlaylistTests
         File.WriteAllText(Path.Combine(folder, "notes.txt"), "not media")
         Db.Reset()
         Ui.Run(Sub()
-                   Dim form As PlayeriNaVB = Started()
+                   Dim form As PlayeriNaVB = MainWindow.Open()
                    form.FolderBdialog.SelectedPath = folder
                    Ui.AnswerDialog(form.FolderBdialog, "", Sub() form.AddFolderStripMenuItem.PerformClick())
                    Assert.Equal(3, form.PlayList.Items.Count)
@@ -55,7 +49,7 @@ Public Class PlaylistTests
         Dim other As String = TestMedia.Wav(Path.Combine(folder, "other.txt"), 1)
         Db.Reset()
         Ui.Run(Sub()
-                   Dim form As PlayeriNaVB = Started()
+                   Dim form As PlayeriNaVB = MainWindow.Open()
                    Dim drop As New DataObject(DataFormats.FileDrop, {other, song})
                    Ui.Raise(form.PlayList, "OnDragDrop", New DragEventArgs(drop, 0, 0, 0, DragDropEffects.All, DragDropEffects.All))
                    Assert.Equal({"1. No Artist >> song®00:01"}, Listed(form.PlayList))
@@ -70,7 +64,7 @@ Public Class PlaylistTests
         Dim second As String = TestMedia.Wav(Path.Combine(folder, "second.wav"), 1)
         Db.Reset(first, second, TestMedia.Wav(Path.Combine(folder, "third.wav"), 1))
         Ui.Run(Sub()
-                   Dim form As PlayeriNaVB = Started()
+                   Dim form As PlayeriNaVB = MainWindow.Open()
                    form.PlayList.SelectedIndex = 2
                    form.HapusLaguToolStripMenuItem.PerformClick()
                    Assert.Equal({"1. No Artist >> first®00:01", "2. No Artist >> second®00:01"}, Listed(form.PlayList))
@@ -86,7 +80,7 @@ Public Class PlaylistTests
         Dim folder As String = TestMedia.Folder()
         Db.Reset(TestMedia.Wav(Path.Combine(folder, "rain song.wav"), 1), TestMedia.Wav(Path.Combine(folder, "sun.wav"), 1), TestMedia.Wav(Path.Combine(folder, "brain.wav"), 1))
         Ui.Run(Sub()
-                   Dim form As PlayeriNaVB = Started()
+                   Dim form As PlayeriNaVB = MainWindow.Open()
                    form.TCARI.Text = "rain"
                    Assert.True(form.LISTCARI.Visible)
                    Assert.Equal({" >> rain song", " >> brain"}, Listed(form.LISTCARI))
@@ -102,7 +96,7 @@ Public Class PlaylistTests
         Dim quoted As String = TestMedia.Wav(Path.Combine(folder, "rock'n'roll.wav"), 1)
         Db.Reset(gone)
         Ui.Run(Sub()
-                   Dim form As PlayeriNaVB = Started()
+                   Dim form As PlayeriNaVB = MainWindow.Open()
                    form.import.InitialDirectory = folder
                    Ui.AnswerDialog(form.import, "rock'n'roll.wav", Sub() form.TambahLaguToolStripMenuItem.PerformClick())
                    Assert.Equal({"1. No Artist >> rock'n'roll®00:01"}, Listed(form.PlayList))
@@ -115,7 +109,7 @@ Public Class PlaylistTests
         Dim song As String = TestMedia.Wav(Path.Combine(TestMedia.Folder(), "kept.wav"), 1)
         Db.Reset(song)
         Ui.Run(Sub()
-                   Dim form As PlayeriNaVB = Started()
+                   Dim form As PlayeriNaVB = MainWindow.Open()
                    form.PlayList.SelectedIndex = -1
                    form.HapusLaguToolStripMenuItem.PerformClick()
                    Assert.Equal(1, form.PlayList.Items.Count)
@@ -127,7 +121,7 @@ Public Class PlaylistTests
     Public Sub ASearchWithNoMatchLeavesThePreviousHitsListed()
         Db.Reset(TestMedia.Wav(Path.Combine(TestMedia.Folder(), "blue.wav"), 1))
         Ui.Run(Sub()
-                   Dim form As PlayeriNaVB = Started()
+                   Dim form As PlayeriNaVB = MainWindow.Open()
                    form.TCARI.Text = "blue"
                    form.TCARI.Text = "nothing like it"
                    Assert.Equal({" >> blue"}, Listed(form.LISTCARI))

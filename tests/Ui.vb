@@ -1,6 +1,9 @@
 Imports System.Reflection
 Imports System.Threading
 
+' The tests share the playlist file and the settings, and drive forms: one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs each test on a thread of its own, so that it gets fresh default form instances, and
 ''' drives the forms' events as a user would.
