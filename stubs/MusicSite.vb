@@ -36,7 +36,6 @@ Public Class MusicSite
         Dim body As Byte() = Encoding.UTF8.GetBytes(If(found, "<html><body><h1>Music site</h1></body></html>", "Not found"))
         context.Response.StatusCode = If(found, 200, 404)
         context.Response.ContentType = "text/html"
-        context.Response.KeepAlive = False
         context.Response.OutputStream.Write(body, 0, body.Length)
         context.Response.Close()
     End Sub
