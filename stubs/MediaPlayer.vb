@@ -116,11 +116,6 @@ End Namespace
 Namespace AxWMPLib
 
     Public Class _WMPOCXEvents_MediaChangeEvent
-        Public ReadOnly item As Object
-
-        Public Sub New(media As Object)
-            item = media
-        End Sub
     End Class
 
     Public Class AxWindowsMediaPlayer
@@ -150,7 +145,7 @@ Namespace AxWMPLib
             End Get
             Set(value As String)
                 media = New WMPLib.Media(value)
-                RaiseEvent MediaChange(Me, New _WMPOCXEvents_MediaChangeEvent(media))
+                RaiseEvent MediaChange(Me, New _WMPOCXEvents_MediaChangeEvent())
                 Seek(0)
                 Run(WMPLib.WMPPlayState.wmppsPlaying, 1)
             End Set

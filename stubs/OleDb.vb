@@ -12,7 +12,6 @@ Namespace StandIn.OleDb
     End Enum
 
     Public Class OleDbConnection
-        Implements IDisposable
 
         Friend ReadOnly Sqlite As SqliteConnection
 
@@ -39,20 +38,13 @@ Namespace StandIn.OleDb
         Public Function CreateCommand() As OleDbCommand
             Return New OleDbCommand("", Me)
         End Function
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Sqlite.Dispose()
-        End Sub
     End Class
 
+    ' Binds by its place in the collection; its name and type play no part.
     Public Class OleDbParameter
-        Public Property ParameterName As String
-        Public Property OleDbType As OleDbType
         Public Property Value As Object
 
         Public Sub New(name As String, dataType As OleDbType)
-            ParameterName = name
-            OleDbType = dataType
         End Sub
     End Class
 
