@@ -159,6 +159,7 @@ Namespace AxWMPLib
 
         Public ReadOnly Property playState As WMPLib.WMPPlayState
             Get
+                ' Reading the position stops a player that has reached the end.
                 Dim unused As Double = Position
                 Return state
             End Get
