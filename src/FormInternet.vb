@@ -54,8 +54,8 @@ Public Class FormInternet
 
 
     ''' <summary>
-    ''' Any failure, including an error status from the site, counts as offline. The request runs on
-    ''' the calling thread, so the form waits for it.
+    ''' Any failure, including an error status from the site, counts as offline; the error's response
+    ''' is closed. The request runs on the calling thread, so the form waits for it.
     ''' </summary>
     Public Function IsConnectionAvailable() As Boolean
         ' Start the HTTP web request to an
@@ -74,6 +74,7 @@ Public Class FormInternet
         Catch ex As Exception
             ' If an exception is thrown
             ' then a connection is not available
+            If TypeOf ex Is WebException AndAlso CType(ex, WebException).Response IsNot Nothing Then CType(ex, WebException).Response.Close()
             objResp = Nothing
             objWebReq = Nothing
             Return False
@@ -81,7 +82,8 @@ Public Class FormInternet
     End Function
 
     Private Sub TPLAY_Click(sender As System.Object, e As System.EventArgs) Handles TPLAY.Click
-        If IsConnectionAvailable() = True Then
+        ' Stopping needs no connection.
+        If TPLAY.Text = "Stop" OrElse IsConnectionAvailable() = True Then
             Try
                 ' This is the designer's sample text, so it must be replaced before anything
                 ' plays.
@@ -91,9 +93,9 @@ Public Class FormInternet
                 End If
                 ' The hidden LK label only holds the reversed end of the address for the check
                 ' below.
-                LK.Text = StrReverse(TURL.Text)
+                LK.Text = StrReverse(LCase(TURL.Text))
                 LK.Text = Mid(LK.Text, 1, 4)
-                If (LK.Text = "3pm." Or LK.Text = "vaw." Or LK.Text = "4pm." Or LK.Text = "pg3." Or LK.Text = "vmw." Or LK.Text = "iva." Or LK.Text = "gpm." Or LK.Text = "amw." Or Mid(StrReverse(TURL.Text), 1, 5) = "gepm." Or Mid(StrReverse(TURL.Text), 1, 5) = "2pg3." Or LK.Text = "2g3." Or LK.Text = "e4m." Or LK.Text = "smw.") And (TPLAY.Text = "Play" Or TPLAY.Text = "Stop") Then
+                If (LK.Text = "3pm." Or LK.Text = "vaw." Or LK.Text = "4pm." Or LK.Text = "pg3." Or LK.Text = "vmw." Or LK.Text = "iva." Or LK.Text = "gpm." Or LK.Text = "amw." Or Mid(StrReverse(LCase(TURL.Text)), 1, 5) = "gepm." Or Mid(StrReverse(LCase(TURL.Text)), 1, 5) = "2pg3." Or LK.Text = "2g3." Or LK.Text = "e4m." Or LK.Text = "smw.") And (TPLAY.Text = "Play" Or TPLAY.Text = "Stop") Then
                     mainkanhabis()
                 Else
                     MsgBox("Format is not supported !!" & vbCrLf & "Example of song URLs:" & vbCrLf & "http://www.musicsite.example/yoursong.mp3", MsgBoxStyle.Critical, "Notice !!")

@@ -33,6 +33,7 @@ Partial Class FormSetting
         '
         Me.TBALANCE.Location = New System.Drawing.Point(-6, 18)
         Me.TBALANCE.Maximum = 100
+        Me.TBALANCE.Minimum = -100
         Me.TBALANCE.Name = "TBALANCE"
         Me.TBALANCE.Size = New System.Drawing.Size(391, 45)
         Me.TBALANCE.TabIndex = 0

@@ -270,7 +270,7 @@ Public Class PlayeriNaVB
                     Const maxImpactLenght As Integer = 128
 
                     'Create a FileStream to read a section of the Mp3 File
-                    Dim fsSoNiFastPlay As New System.IO.FileStream(mp3SoNi, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                    Using fsSoNiFastPlay As New System.IO.FileStream(mp3SoNi, System.IO.FileMode.Open, System.IO.FileAccess.Read)
 
                     'Check that the file has an ID3Tag - stored at the end of the file
                     If fsSoNiFastPlay.Length > maxImpactLenght Then
@@ -419,6 +419,7 @@ Public Class PlayeriNaVB
                     End If
 
                     fsSoNiFastPlay.Close()
+                    End Using
 
                 End If
 
@@ -1016,7 +1017,7 @@ Public Class PlayeriNaVB
         BTPlay.BackColor = Color.Yellow
 
 
-        Dim tooltip1 As New ToolTip
+        Static tooltip1 As New ToolTip
         tooltip1.ToolTipTitle = "[Play/Pause Button]"
         tooltip1.UseFading = True
         tooltip1.UseAnimation = True
@@ -1036,7 +1037,7 @@ Public Class PlayeriNaVB
         BTStop.BackColor = Color.Yellow
 
 
-        Dim tooltip2 As New ToolTip
+        Static tooltip2 As New ToolTip
         tooltip2.ToolTipTitle = "[Stop Button]"
         tooltip2.UseFading = True
         tooltip2.UseAnimation = True
@@ -1056,7 +1057,7 @@ Public Class PlayeriNaVB
         BTPause.BackColor = Color.Yellow
 
 
-        Dim tooltip3 As New ToolTip
+        Static tooltip3 As New ToolTip
         tooltip3.ToolTipTitle = "[Seeking Button]"
         tooltip3.UseFading = True
         tooltip3.UseAnimation = True
@@ -1076,7 +1077,7 @@ Public Class PlayeriNaVB
         BTBack.BackColor = Color.Yellow
 
 
-        Dim tooltip4 As New ToolTip
+        Static tooltip4 As New ToolTip
         tooltip4.ToolTipTitle = "[Back Button]"
         tooltip4.UseFading = True
         tooltip4.UseAnimation = True
@@ -1096,7 +1097,7 @@ Public Class PlayeriNaVB
         BTFile.BackColor = Color.Yellow
 
 
-        Dim tooltip5 As New ToolTip
+        Static tooltip5 As New ToolTip
         tooltip5.ToolTipTitle = "[Add Song Button]"
         tooltip5.UseFading = True
         tooltip5.UseAnimation = True
@@ -1116,7 +1117,7 @@ Public Class PlayeriNaVB
         BTNext.BackColor = Color.Yellow
 
 
-        Dim tooltip6 As New ToolTip
+        Static tooltip6 As New ToolTip
         tooltip6.ToolTipTitle = "[Next Button]"
         tooltip6.UseFading = True
         tooltip6.UseAnimation = True
@@ -1136,7 +1137,7 @@ Public Class PlayeriNaVB
         BTPLUS.BackColor = Color.Yellow
 
 
-        Dim tooltip7 As New ToolTip
+        Static tooltip7 As New ToolTip
         tooltip7.ToolTipTitle = "[Volume Up Button]"
         tooltip7.UseFading = True
         tooltip7.UseAnimation = True
@@ -1156,7 +1157,7 @@ Public Class PlayeriNaVB
         BTMUTE.BackColor = Color.Yellow
 
 
-        Dim tooltip8 As New ToolTip
+        Static tooltip8 As New ToolTip
         tooltip8.ToolTipTitle = "[Mute Button]"
         tooltip8.UseFading = True
         tooltip8.UseAnimation = True
@@ -1176,7 +1177,7 @@ Public Class PlayeriNaVB
         BTMINS.BackColor = Color.Yellow
 
 
-        Dim tooltip9 As New ToolTip
+        Static tooltip9 As New ToolTip
         tooltip9.ToolTipTitle = "[Volume Down Button]"
         tooltip9.UseFading = True
         tooltip9.UseAnimation = True
@@ -1196,7 +1197,7 @@ Public Class PlayeriNaVB
         BTACAK.BackColor = Color.Yellow
 
 
-        Dim tooltip10 As New ToolTip
+        Static tooltip10 As New ToolTip
         tooltip10.ToolTipTitle = "[Forward Button]"
         tooltip10.UseFading = True
         tooltip10.UseAnimation = True
@@ -1216,7 +1217,7 @@ Public Class PlayeriNaVB
         BTACAKLAGU.BackColor = Color.Yellow
 
 
-        Dim tooltip11 As New ToolTip
+        Static tooltip11 As New ToolTip
         tooltip11.ToolTipTitle = "[Replay Button]"
         tooltip11.UseFading = True
         tooltip11.UseAnimation = True
@@ -1233,7 +1234,7 @@ Public Class PlayeriNaVB
 
     Private Sub LURUT_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LURUT.MouseHover
 
-        Dim tooltip12 As New ToolTip
+        Static tooltip12 As New ToolTip
 
         If LURUT.Text = "F" Then
 
@@ -1734,8 +1735,10 @@ Public Class PlayeriNaVB
         ' Assigning the icon is what shows the tray icon again. Double-click and Open clear it to
         ' hide it.
         Nfi.Icon = My.Resources.ikonku
-        ' Closing only hides the form to the tray. Exitnfi and ExitandOut end the process with
-        ' End, which stops it without passing through this cancel.
+        ' Closing by the user only hides the form to the tray; a shutdown or logoff closes it.
+        ' Exitnfi and ExitandOut end the process with End, which stops it without passing through
+        ' this cancel.
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         e.Cancel = True
         Hide()
         Nfi.ShowBalloonTip(8000)
@@ -1807,7 +1810,7 @@ Public Class PlayeriNaVB
 
         If TCARI.Text = "" Then
             LISTCARI.Visible = False
-        ElseIf TCARI.Text <> "" Or TCARI.Text <> "Search ..." Then
+        ElseIf TCARI.Text <> "" And TCARI.Text <> "Search ..." Then
             LISTCARI.Visible = True
             caridata()
         End If
@@ -1821,8 +1824,8 @@ Public Class PlayeriNaVB
             main()
             padaposisi()
 
-            ' Setting the placeholder fires TextChanged, which makes LISTCARI visible again, so it
-            ' is hidden right after.
+            ' Setting the placeholder fires TextChanged, which leaves LISTCARI as it is, so it is
+            ' hidden right after.
             If TCARI.Text <> "Search ..." Then
                 TCARI.Text = "Search ..."
                 LISTCARI.Visible = False
@@ -1898,9 +1901,8 @@ Public Class PlayeriNaVB
             ' from the last track started from PlayList.
             maincari()
             padaposisi()
-            ' Setting the placeholder raises TCARI_TextChanged, which shows LISTCARI again and
-            ' searches. The list is hidden on the next line, so that line must stay after this
-            ' one.
+            ' Setting the placeholder raises TCARI_TextChanged, which neither shows LISTCARI nor
+            ' searches; the list is hidden on the next line.
             TCARI.Text = "Search ..."
             LISTCARI.Visible = False
 
@@ -1913,8 +1915,8 @@ Public Class PlayeriNaVB
     Private Sub LISTCARI_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles LISTCARI.KeyPress
 
         If (e.KeyChar = Chr(13)) Then
-            ' The placeholder text fires TextChanged, which re-shows LISTCARI. Hiding it stays
-            ' last for that reason.
+            ' The placeholder text fires TextChanged, which leaves LISTCARI and its selection as
+            ' they are for maincari.
             TCARI.Text = "Search ..."
             maincari()
             padaposisi()

@@ -7,6 +7,7 @@ Public Class InternetTests
     ' The program reaches the music site through the http_proxy setting, pointed here at the
     ' stand-in on this machine.
     Private Shared ReadOnly port As Integer
+    Private Shared site As MusicSite
 
     Shared Sub New()
         Dim probe As New TcpListener(Net.IPAddress.Loopback, 0)
@@ -18,7 +19,7 @@ Public Class InternetTests
 
     ' Opens Play from URLs on the main window with the site up or down, and types the address.
     Private Shared Sub WithPlayFromUrls(siteUp As Boolean, address As String, body As Action(Of PlayeriNaVB, FormInternet))
-        Dim site As New MusicSite(port)
+        site = New MusicSite(port)
         If siteUp Then site.Start()
         Try
             Ui.Run(Sub()
@@ -34,7 +35,7 @@ Public Class InternetTests
     End Sub
 
     <Fact>
-    Public Sub WithTheSiteUpASupportedAddressPlaysPausesResumesAndStops()
+    Public Sub WithTheSiteUpASupportedAddressPlaysPausesResumesAndStopsAlsoWhenTheSiteGoesDown()
         WithPlayFromUrls(True, "http://www.musicsite.example/song.mp3",
                          Sub(form, web)
                              Assert.Empty(Ui.Messages(Sub() web.TPLAY.PerformClick()))
@@ -47,7 +48,8 @@ Public Class InternetTests
                              web.TPAUSE.PerformClick()
                              Assert.Equal("Pause", web.TPAUSE.Text)
                              Assert.Equal(WMPPlayState.wmppsPlaying, form.AxWindowsMediaPlayer1.playState)
-                             web.TPLAY.PerformClick()
+                             site.Stop()
+                             Assert.Empty(Ui.Messages(Sub() web.TPLAY.PerformClick()))
                              Assert.Equal("Play", web.TPLAY.Text)
                              Assert.Equal(WMPPlayState.wmppsStopped, form.AxWindowsMediaPlayer1.playState)
                          End Sub)

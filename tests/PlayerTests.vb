@@ -131,9 +131,9 @@ Public Class PlayerTests
                    form.ToolStripSettings.PerformClick()
                    Dim settings As FormSetting = App.MyProject.Forms.FormSetting
                    Assert.True(settings.Visible)
-                   settings.TBALANCE.Value = 30
+                   settings.TBALANCE.Value = -30
                    Ui.Raise(settings.TBALANCE, "OnScroll", EventArgs.Empty)
-                   Assert.Equal(30, form.AxWindowsMediaPlayer1.settings.balance)
+                   Assert.Equal(-30, form.AxWindowsMediaPlayer1.settings.balance)
                    settings.CRESET.Checked = True
                    Assert.Equal(0, form.AxWindowsMediaPlayer1.settings.balance)
                End Sub)

@@ -41,6 +41,9 @@ Public Class StartTests
                    Assert.Null(form.Nfi.Icon)
                    form.Helpnfi.PerformClick()
                    Assert.True(App.MyProject.Forms.FormHelp.Visible)
+                   Dim shutdown As New FormClosingEventArgs(CloseReason.WindowsShutDown, False)
+                   Ui.Raise(form, "OnFormClosing", shutdown)
+                   Assert.False(shutdown.Cancel)
                End Sub)
     End Sub
 
