@@ -24,7 +24,7 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub ClosingHidesToTheTrayAndTheTrayBringsTheWindowBackOrOpensHelp()
+    Public Sub ClosingHidesToTheTrayAndTheTrayBringsTheWindowBackOrOpensHelpButAShutdownCloses()
         Db.Reset()
         Ui.Run(Sub()
                    Dim form As PlayeriNaVB = App.MyProject.Forms.PlayeriNaVB
