@@ -267,16 +267,16 @@ Public Class PlayeriNaVB
                     'MENGEKSRAK PANJANG ARTIS, NAMA LAGU
                     'MP3 has last 128 bytes, read it !!
                     'DATA Structure Tag : 'Song name: 30, Artist name: 30
-                    Const maxImpactLenght As Integer = 128
+                    Const id3TagLength As Integer = 128
 
                     'Create a FileStream to read a section of the Mp3 File
                     Using fsSoNiFastPlay As New System.IO.FileStream(mp3SoNi, System.IO.FileMode.Open, System.IO.FileAccess.Read)
 
                     'Check that the file has an ID3Tag - stored at the end of the file
-                    If fsSoNiFastPlay.Length > maxImpactLenght Then
+                    If fsSoNiFastPlay.Length > id3TagLength Then
 
                         'Move to 128 characters before the end pf the file file - Start of ID3Tag
-                        fsSoNiFastPlay.Position = fsSoNiFastPlay.Length - maxImpactLenght
+                        fsSoNiFastPlay.Position = fsSoNiFastPlay.Length - id3TagLength
 
                         'Check the identifier for ID3V1 - TAG
                         Dim sBuffer((3) - 1) As Byte
@@ -1327,7 +1327,7 @@ Public Class PlayeriNaVB
 
     End Sub
 
-    Private Sub BTKURANG_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTPLUS.MouseLeave
+    Private Sub BTPLUS_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTPLUS.MouseLeave
 
         BTPLUS.BackColor = Color.Empty
 
@@ -1339,7 +1339,7 @@ Public Class PlayeriNaVB
 
     End Sub
 
-    Private Sub BTTAMBAH_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTMINS.MouseLeave
+    Private Sub BTMINS_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTMINS.MouseLeave
 
         BTMINS.BackColor = Color.Empty
 
@@ -1776,14 +1776,14 @@ Public Class PlayeriNaVB
         e.KeyChar = ChrW(0)
     End Sub
 
-    Private Sub CSKIN_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles CZWARNA.SelectedIndexChanged
+    Private Sub CZWARNA_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles CZWARNA.SelectedIndexChanged
         pilihwarna()
     End Sub
 
     ''' <summary>
     ''' MediaChange fires as the player loads a new item. A missing item leaves the label empty.
     ''' </summary>
-    Private Sub AxWindowsMediaPlayer1_CurrentPlaylistChangeEvent(sender As System.Object, e As AxWMPLib._WMPOCXEvents_MediaChangeEvent) Handles AxWindowsMediaPlayer1.MediaChange
+    Private Sub AxWindowsMediaPlayer1_MediaChange(sender As System.Object, e As AxWMPLib._WMPOCXEvents_MediaChangeEvent) Handles AxWindowsMediaPlayer1.MediaChange
         Try
             LBLDURASI.Text = AxWindowsMediaPlayer1.Ctlcontrols.currentItem.durationString
         Catch ex As Exception
