@@ -279,14 +279,14 @@ Public Class PlayeriNaVB
                         fsSoNiFastPlay.Position = fsSoNiFastPlay.Length - id3TagLength
 
                         'Check the identifier for ID3V1 - TAG
-                        Dim sBuffer((3) - 1) As Byte
+                        Dim sBuffer(2) As Byte
                         ' ID3v1 keeps a 128-byte block at the end of the file that starts with
                         ' "TAG". Files of 128 bytes or fewer go straight to the file-name branch.
                         fsSoNiFastPlay.Read(sBuffer, 0, 3)
                         Dim ID3Identifier As String = System.Text.Encoding.Default.GetString(sBuffer)
                         ' ToUpper also accepts a lowercase "tag".
                         If ID3Identifier.ToUpper.Equals("TAG") Then
-                            Dim sBufferSongName((31) - 1) As Byte
+                            Dim sBufferSongName(30) As Byte
                             ' The title is the 30 bytes right after "TAG", and the artist's 30
                             ' bytes follow. Both decode with the system ANSI code page
                             ' (Encoding.Default) and keep their padding until Mp3Song.Name trims
@@ -294,7 +294,7 @@ Public Class PlayeriNaVB
                             fsSoNiFastPlay.Read(sBufferSongName, 0, 30)
                             Dim tajukSoNi As String = System.Text.Encoding.Default.GetString(sBufferSongName)
 
-                            Dim sBufferArtistName((31) - 1) As Byte
+                            Dim sBufferArtistName(30) As Byte
                             fsSoNiFastPlay.Read(sBufferArtistName, 0, 30)
                             Dim artisanSoNi As String = System.Text.Encoding.Default.GetString(sBufferArtistName)
 
@@ -486,7 +486,7 @@ Public Class PlayeriNaVB
                         .SongName = System.IO.Path.GetFileNameWithoutExtension(fi.FullName)
                         ' Search rows get an empty artist and no duration, so their Name holds no
                         ' "®".
-                        .Artist = ("")
+                        .Artist = ""
                     End With
 
                     LISTCARI.Items.Add(laguSonic)
@@ -856,7 +856,7 @@ Public Class PlayeriNaVB
     Sub judulsdgmainxv()
 
         Dim fi As New System.IO.FileInfo(DirectCast(PlayList.SelectedItem, Mp3Song).FullName)
-        Dim judul As String = (System.IO.Path.GetFileNameWithoutExtension(fi.FullName))
+        Dim judul As String = System.IO.Path.GetFileNameWithoutExtension(fi.FullName)
         Text = judul & " | "
 
     End Sub
@@ -864,7 +864,7 @@ Public Class PlayeriNaVB
     Sub judulsdgmainxw()
 
         Dim fi As New System.IO.FileInfo(DirectCast(LISTCARI.SelectedItem, Mp3Song).FullName)
-        Dim judul As String = (System.IO.Path.GetFileNameWithoutExtension(fi.FullName))
+        Dim judul As String = System.IO.Path.GetFileNameWithoutExtension(fi.FullName)
         Text = judul & " | "
 
     End Sub
