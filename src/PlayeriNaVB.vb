@@ -576,7 +576,6 @@ Public Class PlayeriNaVB
 
 
                     myconnection.close()
-                    Dim AllData As String = alldocs.GetFiles("*.mp3*", IO.SearchOption.AllDirectories).ToString
                     PlayList.ValueMember = "FullName"
                     PlayList.DisplayMember = "Name"
                     Dim CMD As New OleDb.OleDbCommand("insert into tbplaylist (path) values(?)", myconnection.open)
@@ -593,7 +592,6 @@ Public Class PlayeriNaVB
 
 
                     myconnection.close()
-                    Dim AllData As String = alldocs.GetFiles("*.wav*", IO.SearchOption.AllDirectories).ToString
                     PlayList.ValueMember = "FullName"
                     PlayList.DisplayMember = "Name"
                     Dim CMD As New OleDb.OleDbCommand("insert into tbplaylist (path) values(?)", myconnection.open)
@@ -610,11 +608,8 @@ Public Class PlayeriNaVB
 
 
                     myconnection.close()
-                    Dim AllData As String = alldocs.GetFiles("*.wmv*", IO.SearchOption.AllDirectories).ToString
                     PlayList.ValueMember = "FullName"
                     PlayList.DisplayMember = "Name"
-                    Dim ID3empat As String = "-"
-
                     Dim CMD As New OleDb.OleDbCommand("insert into tbplaylist (path) values(?)", myconnection.open)
                     CMD.Parameters.AddWithValue("@path", file.FullName)
                     Using CMD
@@ -629,11 +624,8 @@ Public Class PlayeriNaVB
 
 
                     myconnection.close()
-                    Dim AllData As String = alldocs.GetFiles("*.mp4*", IO.SearchOption.AllDirectories).ToString
                     PlayList.ValueMember = "FullName"
                     PlayList.DisplayMember = "Name"
-                    Dim ID3empat As String = "-"
-
                     Dim CMD As New OleDb.OleDbCommand("insert into tbplaylist (path) values(?)", myconnection.open)
                     CMD.Parameters.AddWithValue("@path", file.FullName)
                     Using CMD
@@ -648,11 +640,8 @@ Public Class PlayeriNaVB
 
 
                     myconnection.close()
-                    Dim AllData As String = alldocs.GetFiles("*.3gp*", IO.SearchOption.AllDirectories).ToString
                     PlayList.ValueMember = "FullName"
                     PlayList.DisplayMember = "Name"
-                    Dim ID3empat As String = "-"
-
                     Dim CMD As New OleDb.OleDbCommand("insert into tbplaylist (path) values(?)", myconnection.open)
                     CMD.Parameters.AddWithValue("@path", file.FullName)
                     Using CMD
@@ -667,11 +656,8 @@ Public Class PlayeriNaVB
 
 
                     myconnection.close()
-                    Dim AllData As String = alldocs.GetFiles("*.avi*", IO.SearchOption.AllDirectories).ToString
                     PlayList.ValueMember = "FullName"
                     PlayList.DisplayMember = "Name"
-                    Dim ID3empat As String = "-"
-
                     Dim CMD As New OleDb.OleDbCommand("insert into tbplaylist (path) values(?)", myconnection.open)
                     CMD.Parameters.AddWithValue("@path", file.FullName)
                     Using CMD
@@ -714,7 +700,6 @@ Public Class PlayeriNaVB
                 Try
 
                     myconnection.close()
-                    Dim tambahplaylist As String() = e.Data.GetData(DataFormats.FileDrop, True)
                     PlayList.ValueMember = "FullName"
                     PlayList.DisplayMember = "Name"
                     Dim CMD As New OleDb.OleDbCommand("insert into tbplaylist (path) values(?)", myconnection.open)
