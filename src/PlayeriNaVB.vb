@@ -1758,7 +1758,7 @@ Public Class PlayeriNaVB
     ''' are exactly the strings pilihwarna compares.
     ''' </summary>
     Private Sub CZWARNA_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles CZWARNA.KeyPress
-        e.KeyChar = ChrW(0)
+        e.KeyChar = ControlChars.NullChar
     End Sub
 
     Private Sub CZWARNA_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles CZWARNA.SelectedIndexChanged
@@ -1857,8 +1857,8 @@ Public Class PlayeriNaVB
     Private Sub PlayList_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles PlayList.KeyPress
 
         Try
-            ' Enter (character 13) plays the selected row.
-            If (e.KeyChar = Chr(13)) Then
+            ' Enter (a carriage return) plays the selected row.
+            If (e.KeyChar = ControlChars.Cr) Then
 
                 main()
                 padaposisi()
@@ -1899,7 +1899,7 @@ Public Class PlayeriNaVB
 
     Private Sub LISTCARI_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles LISTCARI.KeyPress
 
-        If (e.KeyChar = Chr(13)) Then
+        If (e.KeyChar = ControlChars.Cr) Then
             ' The placeholder text fires TextChanged, which leaves LISTCARI and its selection as
             ' they are for maincari.
             TCARI.Text = "Search ..."
@@ -2162,7 +2162,7 @@ Public Class PlayeriNaVB
         Public ReadOnly Property Name
 
             Get
-                Dim x() As Char = New Char() {Convert.ToChar(32), Convert.ToChar(0)}
+                Dim x() As Char = New Char() {" "c, ControlChars.NullChar}
                 _artist = _artist.Trim(x)
                 _songName = _songName.TrimEnd(x)
 
