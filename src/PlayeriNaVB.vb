@@ -1466,12 +1466,12 @@ Public Class PlayeriNaVB
         Try
 
             ' Maximum is the track length in whole seconds, so Value maps one-to-one to
-            ' currentPosition. The string values convert implicitly to Integer. Any failure, such
+            ' currentPosition. The Double values convert implicitly to Integer. Any failure, such
             ' as there being no current item, just skips the tick.
-            PCURRENTPOSISI.Maximum = AxWindowsMediaPlayer1.Ctlcontrols.currentItem.duration.ToString
+            PCURRENTPOSISI.Maximum = AxWindowsMediaPlayer1.Ctlcontrols.currentItem.duration
             PCURRENTPOSISI.Increment(1)
-            PCURRENTPOSISI.Maximum = AxWindowsMediaPlayer1.Ctlcontrols.currentItem.duration.ToString
-            PCURRENTPOSISI.Value = AxWindowsMediaPlayer1.Ctlcontrols.currentPosition.ToString
+            PCURRENTPOSISI.Maximum = AxWindowsMediaPlayer1.Ctlcontrols.currentItem.duration
+            PCURRENTPOSISI.Value = AxWindowsMediaPlayer1.Ctlcontrols.currentPosition
             ' After the first tick the timer settles to once per second. The designer leaves it at
             ' the default 100 ms.
             Timer2.Interval = 1000
