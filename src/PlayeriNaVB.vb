@@ -2034,6 +2034,7 @@ Public Class PlayeriNaVB
     Private Sub ExitandOut_Click(sender As Object, e As System.EventArgs) Handles ExitandOut.Click
         Try
             Hide()
+            Nfi.Visible = False
             ' The window hides before the save so it disappears at once. End follows on both
             ' paths, so the process always stops.
             My.Settings.Save()
@@ -2056,6 +2057,7 @@ Public Class PlayeriNaVB
         ' This stops playback, closes both connections and saves the settings before End.
         Try
             Nfi.Icon = Nothing
+            Nfi.Visible = False
             AxWindowsMediaPlayer1.Ctlcontrols.stop()
             myconnection.close()
             sonikoneksi.koneksi.Close()
